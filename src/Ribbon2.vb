@@ -159,6 +159,27 @@ Public Class Ribbon2
 
     End Function
 
+    ''' <summary>
+    ''' onAction of every Insert Links entry, by its tag: "LM" opens the Link Manager, "LNK~n~" inserts m_listmenu(n - 1)
+    ''' and "ALL~folder" every link of that folder into the message of the window that the menu belongs to.
+    ''' </summary>
+    Public Sub InsertLink_Click(control As Microsoft.Office.Core.IRibbonControl)
+        Try
+            Dim arParts = Split(control.Tag & ("~~~~~~~~"), "~")
+            Select Case arParts(0)
+                Case "LM"
+                    btnLinkManager_Click(control)
+                Case "LNK"
+                    InsertHTML(control.Context, LinkHTML(m_listmenu(CInt(arParts(1)) - 1)))
+                Case "ALL"
+                    Dim linkfolder As String = Mid(control.Tag, 5)
+                    InsertHTML(control.Context, String.Join("<br>", m_listmenu.FindAll(Function(x As lstOptions) x.linkfolder = linkfolder).Select(Function(x) LinkHTML(x))))
+            End Select
+        Catch ex As System.Exception
+            handleError(ex, "Ribbon2", "InsertLink_Click", "")
+        End Try
+    End Sub
+
     Public Function Menu1_getImage(control As Microsoft.Office.Core.IRibbonControl) As System.Drawing.Bitmap
         Dim img As Bitmap
         img = (New System.Drawing.Bitmap(My.Resources.options_32))
@@ -533,6 +554,33 @@ Public Class Ribbon2
 #End Region
 
 #Region "Supporting Functions"
+
+    ''' <summary>
+    ''' A Text link as its text linked to its address, an Image link as its image linked to its address.
+    ''' </summary>
+    Private Function LinkHTML(link As lstOptions) As String
+        If link.linktype = "Image" Then
+            Return "<a href=" & quote & link.weburl & quote & "><img src=" & quote & link.imagefileName & quote & " alt=" & quote & System.Web.HttpUtility.HtmlEncode(link.imagealttext) & quote & "></a>"
+        End If
+        Return "<a href=" & quote & link.weburl & quote & ">" & System.Web.HttpUtility.HtmlEncode(link.linktext) & "</a>"
+    End Function
+
+    ''' <summary>
+    ''' Inserts before the closing body tag of the window's message: a compose window's item or the main window's
+    ''' inline response.
+    ''' </summary>
+    Private Sub InsertHTML(context As Object, html As String)
+        Dim item As MailItem
+        If TypeOf context Is Inspector Then
+            item = DirectCast(context, Inspector).CurrentItem
+        Else
+            item = DirectCast(context, Explorer).ActiveInlineResponse
+        End If
+        If item Is Nothing Then Exit Sub
+        Dim pos As Integer = item.HTMLBody.LastIndexOf("</body>", StringComparison.OrdinalIgnoreCase)
+        If pos < 0 Then pos = item.HTMLBody.Length
+        item.HTMLBody = item.HTMLBody.Insert(pos, html)
+    End Sub
 
     Private Shared Function GetResourceText(ByVal resourceName As String) As String
         Dim asm As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()

@@ -18,6 +18,14 @@ Partial Public NotInheritable Class ThisAddIn
     Private my_Explorer As Microsoft.Office.Interop.Outlook.Explorer = Nothing
     Private my_Explorers As Outlook.Explorers = Nothing
 
+    ' One wrapper per compose window and per inline response; curr_Ribbon is the ribbon that Ribbon_Load hands on.
+    Friend Shared my_Windows As List(Of OutlookInspector)
+    Friend Shared my_InlineWindows As List(Of OutlookInlineMsg)
+    Friend Shared curr_Ribbon As Office.IRibbonUI
+    ' The Track and CRM toggles shared by inline responses.
+    Friend Shared bolIMTrack As Boolean
+    Friend Shared bolIMCRM As Boolean
+
     Friend WithEvents CustomTaskPanes As Microsoft.Office.Tools.CustomTaskPaneCollection
     Friend WithEvents Application As Outlook.Application
 
@@ -147,6 +155,47 @@ Partial Public NotInheritable Class ThisAddIn
 #Region "Outlook Events"
 
     Private WithEvents my_Inspectors As Outlook.Inspectors
+
+    ''' <summary>
+    ''' Reads the saved settings into the globals, then hooks the compose windows and the main window's inline
+    ''' responses.
+    ''' </summary>
+    Private Sub ThisAddIn_Startup(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Startup
+        Try
+            gTrackON = My.Settings.Track_Default_ON
+            gCrmON = My.Settings.CRM_Default_ON
+            gCrmOption = My.Settings.CRM_Option_Enabled
+            gRequestTimeout = My.Settings.Request_Timeout
+            gVerifyLink = My.Settings.Verify_Links
+            gCancelSend = My.Settings.Cancel_Send
+            gBypassProxy = My.Settings.Bypass_Proxy
+            gTrackLMOnly = My.Settings.Track_LM_Only
+            gShowCRMSync = My.Settings.Show_CRM_Sync
+            gShowTrackedLinks = My.Settings.Show_Tracked_Links
+            gRalsarexSite = My.Settings.RalsaRex_Site & "/"
+            gWebRequestSite = My.Settings.WebRequest_Site
+            gFeedbackSite = My.Settings.Feedback_Site
+            gHelpSite = My.Settings.Help_Site
+            gInsertImage = My.Settings.Insert_Image
+            gUserScheme = My.Settings.User_Scheme
+            gUserHostName = My.Settings.User_HostName
+            gUserPattern = uGetPattern()
+            gUserAppPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Landenix") & Path.DirectorySeparatorChar
+            gUserLinksFilename = "userlinks.xml"
+            gAppVersion = My.Application.Info.Version.ToString
+            gOutlookVersion = GetOutlookVersion(Application.Version)
+            gTimeZone = TimeZoneInfo.Local.DisplayName
+
+            my_Windows = New List(Of OutlookInspector)
+            my_InlineWindows = New List(Of OutlookInlineMsg)
+            my_Inspectors = Application.Inspectors
+            my_Explorer = Application.ActiveExplorer()
+            AddHandler CType(my_Explorer, Outlook.ExplorerEvents_10_Event).InlineResponse, AddressOf WrappedInlineWindow_InlineResponse
+            AddHandler CType(my_Explorer, Outlook.ExplorerEvents_10_Event).Close, AddressOf WrappedInlineWindow_Close
+        Catch ex As Exception
+            handleError(ex, "ThisAddIn", "Startup", "")
+        End Try
+    End Sub
 
 
 
