@@ -228,7 +228,7 @@ Public Class Ribbon2
             If m_listmenu.Count = 0 Then
                 sb.Append("<button id=""btnAddLinks"" label=""Add links in Link Manager"" screentip=""Add links in Link Manager"" onAction=""InsertLink_Click"" imageMso=""FileLinksToFiles"" tag=""LM~~~~"" />")
                 sb.Append("</menu>")
-                Return uEncodeXML(sb.ToString)
+                Return sb.ToString
             Else
                 'process the links
                 For Each link As lstOptions In m_listmenu

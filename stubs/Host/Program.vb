@@ -4,6 +4,7 @@
 ' input (the README lists them). Dialogs that the add-in opens are real windows; press, set, select and look act on
 ' the one in front, as a user's clicks and typing would.
 Imports System.Collections.Concurrent
+Imports System.Configuration
 Imports System.IO
 Imports System.Reflection
 Imports System.Threading
@@ -163,6 +164,7 @@ Friend Class OutlookHost
     Private Sub Start()
         Dim asm As Assembly = Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Landenix.dll"))
         Dim addInType As Type = asm.GetTypes().First(Function(t) t.IsDefined(GetType(StartupObjectAttribute), False))
+        ApplyConfiguration(asm)
         m_AddIn = CType(Activator.CreateInstance(addInType, New Microsoft.Office.Tools.Outlook.FactoryImpl, New Services(m_App)), IEntryPoint)
         m_AddIn.Initialize()
         m_AddIn.InitializeDataBindings()
@@ -171,6 +173,26 @@ Friend Class OutlookHost
         m_ExplorerUI = LoadUI("Microsoft.Outlook.Explorer")
         m_ComposeUI = LoadUI("Microsoft.Outlook.Mail.Compose")
         Console.WriteLine("started " & asm.GetName().Name & " " & asm.GetName().Version.ToString())
+    End Sub
+
+    ''' <summary>
+    ''' VSTO gives the add-in's domain its configuration file, but Mono's settings provider reads settings only from the
+    ''' entry assembly's config file, which this domain has none of. So the host hands the values of its own config
+    ''' file to the add-in's settings, as .NET would read them: a user's saved value stays.
+    ''' </summary>
+    Private Shared Sub ApplyConfiguration(asm As Assembly)
+        Dim settingsType As Type = asm.GetTypes().First(Function(t) GetType(ApplicationSettingsBase).IsAssignableFrom(t))
+        Dim settings As ApplicationSettingsBase = settingsType.GetProperty("Default", BindingFlags.Static Or BindingFlags.Public).GetValue(Nothing)
+        For Each group As String In {"applicationSettings", "userSettings"}
+            Dim section As ClientSettingsSection = ConfigurationManager.GetSection(group & "/" & settingsType.FullName)
+            If section Is Nothing Then Continue For
+            For Each setting As SettingElement In section.Settings
+                Dim loaded As Object = settings(setting.Name) ' so that PropertyValues tells whether it is the default
+                If group = "applicationSettings" OrElse settings.PropertyValues(setting.Name).UsingDefaultValue Then
+                    settings(setting.Name) = setting.Value.ValueXml.InnerText
+                End If
+            Next
+        Next
     End Sub
 
     Private Sub Inspectors_NewInspector(inspector As Outlook.Inspector)
@@ -375,22 +397,29 @@ Friend Class OutlookHost
         Next
     End Function
 
+    ''' <summary>Clicks a button, found by its text or name, or any other control by its name.</summary>
     Private Shared Sub Press(dialog As Form, text As String)
-        Dim button As Button = AllControls(dialog).OfType(Of Button)().FirstOrDefault(Function(b) b.Visible AndAlso (b.Name = text OrElse b.Text.Replace("&", "") = text))
-        If button Is Nothing Then Throw New ArgumentException("no button " & text & " on " & Describe(dialog))
-        button.PerformClick()
+        Dim ctl As Control = AllControls(dialog).FirstOrDefault(Function(c) c.Visible AndAlso (c.Name = text OrElse (TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text)))
+        If ctl Is Nothing Then Throw New ArgumentException("nothing to press called " & text & " on " & Describe(dialog))
+        If TypeOf ctl Is Button Then
+            CType(ctl, Button).PerformClick()
+        Else
+            ClickOn(ctl)
+        End If
+    End Sub
+
+    Private Shared Sub ClickOn(ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
     End Sub
 
     ''' <summary>Types into a field, or clicks a check box until it shows the value (on or off).</summary>
     Private Shared Sub SetValue(dialog As Form, args As String)
         Dim parts As String() = args.Split(New Char() {" "c}, 2)
-        Dim ctl As Control = AllControls(dialog).FirstOrDefault(Function(c) c.Name = parts(0))
+        Dim ctl As Control = AllControls(dialog).FirstOrDefault(Function(c) c.Visible AndAlso c.Name = parts(0))
         Dim value As String = If(parts.Length > 1, parts(1), "")
-        If ctl Is Nothing Then Throw New ArgumentException("no field " & parts(0) & " on " & Describe(dialog))
+        If ctl Is Nothing Then Throw New ArgumentException("no field " & parts(0) & " shown on " & Describe(dialog))
         If TypeOf ctl Is CheckBox Then
-            If CType(ctl, CheckBox).Checked <> (value = "on") Then
-                GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
-            End If
+            If CType(ctl, CheckBox).Checked <> (value = "on") Then ClickOn(ctl)
         Else
             ctl.Text = value
         End If
