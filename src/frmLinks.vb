@@ -151,7 +151,7 @@ Public Class frmLinks
     Private Sub btnDeleteLink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteLink.Click
         If dgvLinks.CurrentRow Is Nothing Then Exit Sub
         Dim row As DataRowView = dgvLinks.CurrentRow.DataBoundItem
-        row("Status") = "D"
+        row.Row("Status") = "D"
         bolLinkChanges = True
     End Sub
 
