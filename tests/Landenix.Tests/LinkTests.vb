@@ -38,13 +38,14 @@ Public Class LinkTests
     <Fact>
     Public Sub FoldersAndLinks_AreRenamedAndDeleted()
         Dim home As String = outlook.NewHome()
-        OutlookFixture.WriteLinks(home, {"Home", "https://www.example.com/", ""}, {"Shop", "https://shop.example.com/", "Sales"}, {"Legacy", "https://old.example.com/", "Old"})
+        OutlookFixture.WriteLinks(home, {"Home", "https://www.example.com/", ""}, {"Shop", "https://shop.example.com/", "Sales", "Text", "true", "", "", "Shop"}, {"Legacy", "https://old.example.com/", "Old"})
         outlook.Run(home, "start", "click btnLinkManager",
             "select Sales", "press Rename Folder", "set txtName Deals", "press Save",
+            "select Shop", "press Edit Link", "set txtInsertName Our shop", "press btnSaveClose",
             "select Old", "press Delete Folder",
             "select Insert Links", "select Home", "press Delete Link", "press Close", "press Yes")
         Dim links As XElement = XElement.Load(OutlookFixture.LinksFile(home))
-        Assert.Equal({"Shop|Deals"}, links...<link>.Select(Function(l) l.<name>.Value & "|" & l.<linkfolder>.Value))
+        Assert.Equal({"Our shop|Deals"}, links...<link>.Select(Function(l) l.<name>.Value & "|" & l.<linkfolder>.Value))
     End Sub
 
     <Fact>

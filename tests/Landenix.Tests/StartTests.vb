@@ -33,11 +33,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub InlineToggles_StartFromTheDefaultsAtEachReply_AndKeepAClick()
-        Dim output As String = outlook.Session("reply", "click ToggleButton1Inline", "ribbon", "close", "reply", "ribbon")
+        Dim output As String = outlook.Session("reply", "click ToggleButton1Inline", "ribbon", "close", "reply", "ribbon",
+                                               "click ToggleButton1Inline", "to bob@example.org", "body <a href=""https://www.example.com/"">x</a>", "send")
         Dim ribbons As String() = Regex.Split(output, "ribbon of the main window:")
         Assert.Contains("ToggleButton1Inline ""Track"" pressed=False", ribbons(1))
         Assert.Contains("ToggleButton1Inline ""Track"" pressed=True", ribbons(2))
         Assert.Contains("ToggleButton2Inline ""CRM"" pressed=False visible=False", ribbons(2))
+        Assert.Equal("<html><head></head><body><a href=""https://www.example.com/"">x</a></body></html>", OutlookFixture.SentBody(output))
     End Sub
 
     <Fact>
