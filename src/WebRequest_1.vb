@@ -1,3 +1,5 @@
+Imports System.Runtime.Serialization
+
 ''' <summary>
 ''' The request that registers a message's links with the tracking service (POST api/send), sent as the JSON that
 ''' JSONHelper.Serialize makes of it.

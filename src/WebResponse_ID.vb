@@ -1,3 +1,5 @@
+Imports System.Runtime.Serialization
+
 ''' <summary>
 ''' The tracking service's answer to WebRequest_1. status 100 is success; hrefID holds one tracked address per
 ''' submitted link, in order; crm the addresses to copy; emailPixel the open-tracking image.

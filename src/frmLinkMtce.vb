@@ -264,7 +264,7 @@ SkipDupCheck:
 
     End Sub
 
-    Private Sub txtLink_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtLink_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLink.Enter
         ' Select the entire field when enter
         sender.SelectAll()
     End Sub
