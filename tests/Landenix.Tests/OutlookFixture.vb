@@ -1,5 +1,4 @@
 Imports System.Diagnostics
-Imports System.Net.Sockets
 
 <CollectionDefinition("Outlook")>
 Public Class OutlookCollection
@@ -38,17 +37,11 @@ Public Class OutlookFixture
     End Function
 
     Public Sub StartService()
-        m_Service = Process.Start(New ProcessStartInfo("mono", """" & Program("TrackingService") & """ 8765 " & Sender & " " & Crm) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        For i As Integer = 1 To 100
-            Try
-                Using client As New TcpClient("127.0.0.1", 8765)
-                    Return
-                End Using
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
-        Throw New TimeoutException("the tracking service did not start")
+        m_Service = Process.Start(New ProcessStartInfo("mono", """" & Program("TrackingService") & """ 8765 " & Sender & " " & Crm) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        ' It says so once it listens, and ends at once when the port is taken.
+        If m_Service.StandardOutput.ReadLine() <> "tracking service on " & Service Then
+            Throw New InvalidOperationException("the tracking service did not start: " & m_Service.StandardError.ReadToEnd())
+        End If
     End Sub
 
     Public Sub StopService()
