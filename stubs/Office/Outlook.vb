@@ -275,12 +275,6 @@ Namespace Microsoft.Office.Interop.Outlook
             Return rec
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_List.Count
-            End Get
-        End Property
-
         Friend Function OfRecipientType(type As OlMailRecipientType) As IEnumerable(Of Recipient)
             Return m_List.Where(Function(r) r.Type = type)
         End Function

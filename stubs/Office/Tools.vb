@@ -11,10 +11,7 @@ Namespace Microsoft.VisualStudio.Tools.Applications.Runtime
         Inherits Attribute
 
         Public Sub New(index As Integer)
-            Me.Index = index
         End Sub
-
-        Public ReadOnly Property Index As Integer
     End Class
 
     ''' <summary>The document cache of a host item; an Outlook add-in has none, so DataHost stays Nothing.</summary>
@@ -81,17 +78,8 @@ Namespace Microsoft.Office.Tools.Outlook
     End Interface
 
     Public MustInherit Class FormRegionCollectionBase
-        Private ReadOnly m_List As IList(Of IFormRegion)
-
         Protected Sub New(list As IList(Of IFormRegion))
-            m_List = list
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_List.Count
-            End Get
-        End Property
     End Class
 
     Public Interface Factory
