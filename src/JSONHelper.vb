@@ -18,7 +18,7 @@ Public Class JSONHelper
             Dim serializer As New DataContractJsonSerializer(obj.[GetType]())
             Dim stream As New MemoryStream()
             serializer.WriteObject(stream, obj)
-            Dim returnValue As String = Encoding.Default.GetString(stream.ToArray())
+            Dim returnValue As String = Encoding.UTF8.GetString(stream.ToArray())
             stream.Dispose()
 
             If returnValue Is Nothing Then

@@ -703,6 +703,7 @@ Partial Public NotInheritable Class ThisAddIn
                         messDialog.labCriticalLevel.Text = resID.level
                         messDialog.rtbMessage.Text = resID.verbiage
                         MesDialogResult = messDialog.ShowDialog()
+                        messDialog.Dispose()
 
 
                     End If
@@ -714,6 +715,7 @@ Partial Public NotInheritable Class ThisAddIn
                     messDialog.labCriticalLevel.Text = resID.level
                     messDialog.rtbMessage.Text = resID.verbiage
                     MesDialogResult = messDialog.ShowDialog()
+                    messDialog.Dispose()
 
 
                     If MesDialogResult = DialogResult.OK Then
@@ -756,7 +758,8 @@ Partial Public NotInheritable Class ThisAddIn
                 For i As Integer = 0 To resID.crm.Count - 1
                     dbg("CRM Recipient resolve " & (i + 1).ToString)
                     ' Each CRM address is added as a blind copy and resolved. An unresolved one
-                    ' asks the user, and No cancels the send with 2.
+                    ' asks the user, and No takes the blind copies added so far off the draft
+                    ' and cancels the send with 2.
                     thisRecip = myItem.Recipients.Add(resID.crm(i))
                     thisRecip.Type = Outlook.OlMailRecipientType.olBCC
                     If thisRecip.Resolve() Then
@@ -766,6 +769,9 @@ Partial Public NotInheritable Class ThisAddIn
                         If MsgBox("CRM recipient could not be resolved: " & vbNewLine & _
                                     resID.crm(i).ToString & vbNewLine & vbNewLine & "Okay to continue?", _
                                     MsgBoxStyle.YesNo, "Ralsarex") = MsgBoxResult.No Then
+                            For j As Integer = 0 To i
+                                myItem.Recipients.Remove(myItem.Recipients.Count)
+                            Next
                             myItem = Nothing
                             resID = Nothing
 

@@ -102,6 +102,8 @@ Public Class frmLinkMtce
                 ' Use datatable for more speed
                 For Each dr In dt1.Rows
                     tgroup = dr("LinkFolder").ToString
+                    ' Insert Links rows are stored with an empty LinkFolder.
+                    If tgroup = "" Then tgroup = "Insert Links"
                     trow = CInt(dr("DTRow").ToString)
                     ' Any active row in the folder being saved to that already holds this address
                     ' blocks the save, in any mode.
@@ -171,7 +173,7 @@ SkipDupCheck:
                     ' the same.
                     If m_CurrentFolder = "Insert Links" Then lfolder = ""
                     m_datatable.Rows.Add(tshow, ImageList1.Images(tIndex),
-                                         txtInsertName.Text, txtLinkText.Text, cboLink.Text, Format(Now, "yyyy-MM-dd hh:mm:ss"), ImageList1.Images(2),
+                                         txtInsertName.Text, txtLinkText.Text, cboLink.Text, Format(Now, "yyyy-MM-dd HH:mm:ss"), ImageList1.Images(2),
                                          cboType.Text, m_linkseq, 0, lfolder, txtImage.Text, txtAltImage.Text, 0, m_DTRow, "A")
                     ' Both counters move on after every add, so each new row gets its own DTRow
                     ' and sequence number. The duplicate search depends on DTRow.
@@ -378,6 +380,7 @@ SkipDupCheck:
                 rect, Color.FromArgb(50, 50, 50), Color.FromArgb(220, 220, 220), _
                 LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(GBrush, rect)
+            GBrush.Dispose()
         End With
     End Sub
 

@@ -3,7 +3,7 @@ Public Class frmSettings
 
 
     ''' <summary>
-    ''' Checks run in order (present, numeric, at least 1000 ms). A failure focuses the box and
+    ''' Checks run in order (present, numeric, at least 1000 ms, at most Integer.MaxValue). A failure focuses the box and
     ''' returns before any global or setting changes, so nothing is applied or saved.
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -18,8 +18,13 @@ Public Class frmSettings
             txtTimeout.Focus()
             Exit Sub
         End If
-        If CType(txtTimeout.Text, Integer) < 1000 Then
+        If CDbl(txtTimeout.Text) < 1000 Then
             MsgBox("Web Request time-out minimum = 1000", , "Ralsarex")
+            txtTimeout.Focus()
+            Exit Sub
+        End If
+        If CDbl(txtTimeout.Text) > Integer.MaxValue Then
+            MsgBox("Web Request time-out maximum = " & Integer.MaxValue, , "Ralsarex")
             txtTimeout.Focus()
             Exit Sub
         End If
@@ -119,6 +124,7 @@ Public Class frmSettings
         Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
         Dim lgBrush As New LinearGradientBrush(rect, Color.FromArgb(50, 50, 50), Color.FromArgb(220, 220, 220), LinearGradientMode.ForwardDiagonal)
         e.Graphics.FillRectangle(lgBrush, rect)
+        lgBrush.Dispose()
     End Sub
     ''' <summary>
     ''' These handlers use Click, which fires for user clicks only. Code that sets Checked, as in

@@ -51,7 +51,7 @@ L0:
 
             ' hh is a 12-hour clock with no AM/PM marker, so 14:05 appears as 02:05. dbg entries
             ' use the 24-hour HH.
-            rString = "Date and Time: " + vbTab + vbTab + Now.ToString("yyyy-MM-dd hh:mm:ss") + " (" + gTimeZone + ")" + vbNewLine
+            rString = "Date and Time: " + vbTab + vbTab + Now.ToString("yyyy-MM-dd HH:mm:ss") + " (" + gTimeZone + ")" + vbNewLine
             rString += "Machine Name: " + vbTab + vbTab + Environment.MachineName + vbNewLine
             rString += "Computer Info: " + vbTab + vbTab + My.Computer.Info.OSFullName + vbNewLine
             rString += "Operating System: " + vbTab + Environment.OSVersion.ToString + vbNewLine
@@ -103,7 +103,7 @@ L0:
 
             'Misc
             rString += "<table border='1' cellpadding='2' style='font-family:calibri; font-size:14px; background-color:#EFF0F1;'>"
-            rString += "<tr><td style='color:#948A54;font-weight:bold;'>Date and Time</td><td>" + Now.ToString("yyyy-MM-dd hh:mm:ss") + "  (" + uEncodeXML(gTimeZone) + ")</td></tr>"
+            rString += "<tr><td style='color:#948A54;font-weight:bold;'>Date and Time</td><td>" + Now.ToString("yyyy-MM-dd HH:mm:ss") + "  (" + uEncodeXML(gTimeZone) + ")</td></tr>"
             rString += "<tr><td style='color:#948A54;font-weight:bold;'>Computer Info</td><td>" + uEncodeXML(My.Computer.Info.OSFullName) + "</td></tr>"
             rString += "<tr><td style='color:#948A54;font-weight:bold;'>Operating System</td><td>" + uEncodeXML(Environment.OSVersion.ToString) + "</td></tr>"
             rString += "<tr><td style='color:#948A54;font-weight:bold;'>Application Version</td><td>" + uEncodeXML(My.Application.Info.ProductName) + "  " + uEncodeXML(My.Application.Info.Version.ToString) + "</td></tr>"

@@ -96,6 +96,7 @@ Module modRegistry
                 dbg("Reg Value = -1")
                 Return -1
             End If
+            rkSendPicSubKey.Close()
             ' The value is read through the full path rather than the key opened above. That key
             ' is used only to check that it exists.
             Dim rVal As Integer = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + Reg_Options_Mail, "Send Pictures With Document", -1))
@@ -118,6 +119,7 @@ Module modRegistry
                 ' the Bitness value is missing.
                 Return "n/a *"
             End If
+            rkBitnessSubKey.Close()
 
             Dim rValue As String = CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" + Reg_Outlook_Bitness, "Bitness", "n/a"))
             Return rValue
@@ -138,6 +140,7 @@ Module modRegistry
                 ' Description value is absent.
                 Return "Missing *"
             End If
+            rkBaninstSubKey.Close()
 
             Dim rValue As String = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + Reg_AddIn_Name, "Description", "Missing"))
             Return rValue

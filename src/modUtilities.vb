@@ -650,6 +650,7 @@ Module modUtilities
     Public Sub Open_Link_Manager()
         Dim fLinks As New frmLinks
         fLinks.ShowDialog()
+        fLinks.Dispose()
     End Sub
     ''' <summary>
     ''' "Image" is compared case-sensitively. Tracked links use indices 0 and 1, untracked links 8

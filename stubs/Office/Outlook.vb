@@ -275,6 +275,17 @@ Namespace Microsoft.Office.Interop.Outlook
             Return rec
         End Function
 
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_List.Count
+            End Get
+        End Property
+
+        ''' <summary>Takes off the recipient at Index, counted from 1.</summary>
+        Public Sub Remove(Index As Integer)
+            m_List.RemoveAt(Index - 1)
+        End Sub
+
         Friend Function OfRecipientType(type As OlMailRecipientType) As IEnumerable(Of Recipient)
             Return m_List.Where(Function(r) r.Type = type)
         End Function

@@ -51,16 +51,18 @@ Public Class LinkTests
     <Fact>
     Public Sub FolderAndLinkChecks_StopASaveWithTheirMessage()
         Dim home As String = outlook.NewHome()
-        OutlookFixture.WriteLinks(home, {"Shop", "https://shop.example.com/", "Sales"})
+        OutlookFixture.WriteLinks(home, {"Shop", "https://shop.example.com/", "Sales"}, {"Home", "https://www.example.com/", ""})
         Dim output As String = outlook.Run(home, "start", "click btnLinkManager",
             "press New Folder", "press Save", "press OK", "set txtName Ignore Links", "press Save", "press OK",
             "set txtName Sales", "press Save", "press OK", "press Cancel",
             "select Sales", "press New Link", "set txtInsertName Shop 2", "set txtLinkText Shop", "set cboLink shop", "press btnSaveClose", "press OK",
-            "set cboLink https://shop.example.com/", "press btnSaveClose", "press OK", "press Cancel", "press Close")
-        For Each message As String In {"Name must be entered", "Name is reserved.", "Folder already exists.", "Invalid Address format", "Link already exists in this Folder"}
+            "set cboLink https://shop.example.com/", "press btnSaveClose", "press OK", "press Cancel",
+            "select Insert Links", "press New Link", "set txtInsertName Home 2", "set txtLinkText Home", "set cboLink https://www.example.com/", "press btnSaveClose", "press OK", "press Cancel", "press Close")
+        For Each message As String In {"Name must be entered", "Name is reserved.", "Folder already exists.", "Invalid Address format"}
             Assert.Contains("dialog [Ralsarex] " & message, output)
         Next
-        Assert.Single(XElement.Load(OutlookFixture.LinksFile(home))...<link>)
+        Assert.Equal(2, Regex.Matches(output, "Link already exists in this Folder").Count)
+        Assert.Equal(2, XElement.Load(OutlookFixture.LinksFile(home))...<link>.Count())
     End Sub
 
     <Fact>

@@ -12,10 +12,10 @@ Public Class OptionsTests
     Public Sub Settings_RefuseABadTimeOut_ApplyToOpenWindows_AndAreReadAtTheNextStart()
         Dim home As String = outlook.NewHome()
         Dim output As String = outlook.Run(home, "start", "new", "close", "new", "click btnSettings", "press lblAdvanced", "look",
-            "set txtTimeout", "press Apply", "press OK", "set txtTimeout soon", "press Apply", "press OK", "set txtTimeout 999", "press Apply", "press OK",
+            "set txtTimeout", "press Apply", "press OK", "set txtTimeout soon", "press Apply", "press OK", "set txtTimeout 999", "press Apply", "press OK", "set txtTimeout 1e10", "press Apply", "press OK",
             "set txtTimeout 30000", "set chkTrack off", "press Apply", "press Yes", "ribbon")
         Assert.Contains("txtTimeout: 20000", output)
-        For Each message As String In {"must be entered", "must be numeric", "minimum = 1000", "apply the Track change to all Open messages?"}
+        For Each message As String In {"must be entered", "must be numeric", "minimum = 1000", "maximum = 2147483647", "apply the Track change to all Open messages?"}
             Assert.Contains(message, output)
         Next
         Assert.Contains("ToggleButton1 ""Track"" pressed=False", output)
