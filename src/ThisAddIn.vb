@@ -248,7 +248,7 @@ Partial Public NotInheritable Class ThisAddIn
             bolCRM = False
         End If
         ' CRM without link tracking needs confirmation, and any answer but Yes cancels the send.
-        ' After Yes the handler still exits at 209, so AssignID is not called for this message.
+        ' After Yes the handler still exits below, as tracking is off, so AssignID is not called for this message.
         If bolTrack = False And bolCRM = True And gShowCRMSync = True Then   'GR0012
             'Call Dialog asking for permission to sync with CRM
             Dim crmSyncPermission As New dlgCRMSync
@@ -432,7 +432,7 @@ Partial Public NotInheritable Class ThisAddIn
                 ' 501 (both 1-based from InStr), strBody takes 413 chars from index 100 and ends
                 ' on the header's last ">". strTail starts at index 513. So only the part above
                 ' the first quoted From: header is searched for links, and strTail is appended
-                ' back at 725.
+                ' back before the pixel step.
                 strBody = myItem.HTMLBody.Substring(iPosAll - 1, iPosFrom - iPosAll + 13)
                 strTail = myItem.HTMLBody.Substring(iPosFrom - 1 + 13)
             End If
@@ -472,8 +472,8 @@ Partial Public NotInheritable Class ThisAddIn
                     Continue For 'a link set which is already a Banantag href typically from SendTo or Forward
                 End If
                 ' strAlreadyDone holds each accepted URL wrapped in tildes, e.g. "~a~~b~" after a
-                ' and b, compared case-insensitively. It doubles as the "any links found" test at
-                ' 423.
+                ' and b, compared case-insensitively. It doubles as the "any links found" test
+                ' below.
                 If InStr(strAlreadyDone, mymatchFOR & "~", CompareMethod.Text) > 0 Then
                     Continue For 'already processed this link
                 End If
@@ -582,11 +582,11 @@ Partial Public NotInheritable Class ThisAddIn
             For i As Integer = 0 To arrUniqueHref.Count - 1
                 dbg("Resolve Link = " & arrUH_track(i).ToString & " .. " & arrUniqueHref(i).ToString & " " & arrUH_resolve(i).ToString)
                 If arrUH_track(i) = "Y" Then
-                    ' One tracked URL per line, for the confirmation box at 507. If it stays
+                    ' One tracked URL per line, for the confirmation box below. If it stays
                     ' empty, no link is tracked.
                     CoucouTagHTTP_Encoded = CoucouTagHTTP_Encoded & vbNewLine & "     " & arrUniqueHref(i).ToString
                     ' arrUH_textorig keeps only the tracked URLs, in the same order as resLinks.
-                    ' The response's hrefID list is paired with it by position at 669, so the
+                    ' The response's hrefID list is paired with it by position further on, so the
                     ' service must return one ID per submitted link in request order. A longer
                     ' hrefID list throws, and AssignID returns 1.
                     arrUH_textorig.Add(arrUniqueHref(i).ToString)

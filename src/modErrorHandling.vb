@@ -49,8 +49,6 @@ L0:
 
         Try
 
-            ' hh is a 12-hour clock with no AM/PM marker, so 14:05 appears as 02:05. dbg entries
-            ' use the 24-hour HH.
             rString = "Date and Time: " + vbTab + vbTab + Now.ToString("yyyy-MM-dd HH:mm:ss") + " (" + gTimeZone + ")" + vbNewLine
             rString += "Machine Name: " + vbTab + vbTab + Environment.MachineName + vbNewLine
             rString += "Computer Info: " + vbTab + vbTab + My.Computer.Info.OSFullName + vbNewLine
