@@ -205,10 +205,10 @@ Public Class Ribbon2
     ''' </summary>
     Public Function MenuLinks_GetContent(control As IRibbonControl) As Object
         Dim link_text As String
-        Dim link_text_short As String = ""
+        Dim last_folder As String = ""
         Dim link_type As String
         Dim linkfolder As String
-        Dim folder_count As Integer = 1
+        Dim link_count As Integer = 1
         Dim uid_count As Integer = 1
         Dim folder_open As Boolean = False
         Dim action As String
@@ -237,7 +237,7 @@ Public Class Ribbon2
                         ' A single & in a ribbon label marks an access key, so " & " is doubled to
                         ' show the ampersand itself.
                         link_text = uEncodeXML(Replace(link.Name.ToString, " & ", " && "))
-                        action = "LNK~" & folder_count.ToString & "~"
+                        action = "LNK~" & link_count.ToString & "~"
 
                         'default for messages
                         link_type = link.linktype
@@ -263,7 +263,7 @@ Public Class Ribbon2
                         sb.Append("<button id=""btnAddLinks" & uid_count.ToString & """ label=""" & link_text & """ screentip=""" & screenTip & """ onAction=""InsertLink_Click"" tag=""" & action & """ getImage=""btnInsertLink_getImage"" />")
                     Else
                         'linkfolder is not blank
-                        If link_text_short <> link.linkfolder Then
+                        If last_folder <> link.linkfolder Then
                             'folder header
                             'insert a folder
                             If folder_open = True Then
@@ -290,13 +290,13 @@ Public Class Ribbon2
                             sb.Append("<button id=""btnAddLinks" & uid_count.ToString & """ label=""" & link_text & """ screentip=""" & screenTip & """ onAction=""InsertLink_Click"" tag=""" & action & """ />")
                             uid_count = uid_count + 1
 
-                            'save link_text_short for comparison to next link
-                            link_text_short = link.linkfolder
+                            'save last_folder for comparison to next link
+                            last_folder = link.linkfolder
                         End If
 
                         'insert a link
                         link_text = uEncodeXML(Replace(link.Name.ToString, " & ", " && "))
-                        action = "LNK~" & folder_count.ToString & "~"
+                        action = "LNK~" & link_count.ToString & "~"
 
                         'default for messages
                         link_type = link.linktype
@@ -318,7 +318,7 @@ Public Class Ribbon2
                         End If
                     End If
                     'increment counter
-                    folder_count += 1
+                    link_count += 1
                     uid_count = uid_count + 1
                 Next
             End If

@@ -577,14 +577,14 @@ Partial Public NotInheritable Class ThisAddIn
                 End If
             End If
 
-            Dim CoucouTagHTTP_Encoded As String = ""
+            Dim strTrackedLinks As String = ""
             Dim resLinks As New List(Of href)
             For i As Integer = 0 To arrUniqueHref.Count - 1
                 dbg("Resolve Link = " & arrUH_track(i).ToString & " .. " & arrUniqueHref(i).ToString & " " & arrUH_resolve(i).ToString)
                 If arrUH_track(i) = "Y" Then
                     ' One tracked URL per line, for the confirmation box below. If it stays
                     ' empty, no link is tracked.
-                    CoucouTagHTTP_Encoded = CoucouTagHTTP_Encoded & vbNewLine & "     " & arrUniqueHref(i).ToString
+                    strTrackedLinks = strTrackedLinks & vbNewLine & "     " & arrUniqueHref(i).ToString
                     ' arrUH_textorig keeps only the tracked URLs, in the same order as resLinks.
                     ' The response's hrefID list is paired with it by position further on, so the
                     ' service must return one ID per submitted link in request order. A longer
@@ -598,7 +598,7 @@ Partial Public NotInheritable Class ThisAddIn
             arrUH_resolve.Clear()
             arrUniqueHref.Clear()
             'Afterwards, If no links were added to the web request and pixel image option is not enabled. We will cancel the rest of the process with the web request
-            If CoucouTagHTTP_Encoded = "" And gInsertImage = False Then
+            If strTrackedLinks = "" And gInsertImage = False Then
                 resLinks = Nothing
 
                 myItem = Nothing
@@ -613,12 +613,12 @@ Partial Public NotInheritable Class ThisAddIn
             If gVerifyLink = True Then
 
                 'GR0006 Link verification
-                If CoucouTagHTTP_Encoded <> "" Then
+                If strTrackedLinks <> "" Then
 
                     Dim sResponse As Boolean
 
                     sResponse = (MsgBox("The following Links have been identified:" & vbNewLine & _
-                                     CoucouTagHTTP_Encoded & vbNewLine & _
+                                     strTrackedLinks & vbNewLine & _
                                      vbNewLine & "Okay to continue?", MsgBoxStyle.YesNo, "Ralsarex") = MsgBoxResult.No)
                     If sResponse = True Then
                         resLinks = Nothing
@@ -634,10 +634,10 @@ Partial Public NotInheritable Class ThisAddIn
             'Send request to assign match IDs.
             dbg("New Request")
 
-            Dim objWebRequest = New WebRequest_1(gUserEmailAddress, User_SMTPAddress, _
+            Dim objWebRequest = New WebRequest_ID(gUserEmailAddress, User_SMTPAddress, _
                                                   msgSub, resLinks, gAppVersion, gOutlookVersion.ToString, bolCRM)
             dbg("Serialize Request")
-            Dim strData As String = JSONHelper.Serialize(Of WebRequest_1)(objWebRequest)
+            Dim strData As String = JSONHelper.Serialize(Of WebRequest_ID)(objWebRequest)
             resLinks = Nothing
 
             If strData Is Nothing Then

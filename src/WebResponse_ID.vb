@@ -1,7 +1,7 @@
 Imports System.Runtime.Serialization
 
 ''' <summary>
-''' The tracking service's answer to WebRequest_1. status 100 is success; hrefID holds one tracked address per
+''' The tracking service's answer to WebRequest_ID. status 100 is success; hrefID holds one tracked address per
 ''' submitted link, in order; crm the addresses to copy; emailPixel the open-tracking image.
 ''' </summary>
 <DataContract()>

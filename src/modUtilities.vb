@@ -66,7 +66,7 @@ Module modUtilities
 
     Public Function GetSMTPAddressRDO(item As Object) As String
         Dim adl As String = ""
-        Dim obj As Integer = 1
+        Dim iStep As Integer = 1
         Dim ns As Microsoft.Office.Interop.Outlook.NameSpace
         Dim acct As Redemption.RDOAccount
         Dim adr As Redemption.RDOAddressEntry
@@ -76,59 +76,59 @@ Module modUtilities
         Dim rec As Microsoft.Office.Interop.Outlook.Recipient
         Dim Recipients As Microsoft.Office.Interop.Outlook.Recipients
         Try
-            ' obj counts the steps reached, and it is appended to every "~ GSAR" debug message so
+            ' iStep counts the steps reached, and it is appended to every "~ GSAR" debug message so
             ' a logged failure can be traced to a step.
             session = CreateObject("Redemption.RDOSession")
-            obj += 1
+            iStep += 1
 
             ns = Globals.ThisAddIn.Application.Session
-            obj += 1
+            iStep += 1
             ' Sharing Outlook's MAPI session lets Redemption work on the logged-on profile without
             ' a separate logon.
             session.MAPIOBJECT = ns.MAPIOBJECT
 
-            obj += 1
+            iStep += 1
             gCU_SMTPAddress = uIfNull(session.CurrentUser.SMTPAddress, "")
 
-            obj += 1
+            iStep += 1
             rdo = session.GetMessageFromID(item.EntryID)
 
-            obj += 1
+            iStep += 1
             ' With no account, gSender_SMTPAddress is not assigned here and keeps whatever value
             ' it already held. The same applies to any account type not listed below.
             If rdo.Account Is Nothing Then
                 gAccount_Type = "*"
             Else
-                obj += 1
+                iStep += 1
                 acct = rdo.Account
-                obj += 1
+                iStep += 1
                 gAccount_Type = acct.AccountTypeStr
 
-                Dim asa As Redemption.RDOPOP3Account
-                Dim asa3 As Redemption.RDOIMAPAccount
-                Dim asa4 As Redemption.RDOHTTPAccount
-                Dim asa2 As Redemption.RDOExchangeAccount
-                Dim asa5 As Redemption.RDOMAPIAccount
+                Dim pop3Account As Redemption.RDOPOP3Account
+                Dim imapAccount As Redemption.RDOIMAPAccount
+                Dim httpAccount As Redemption.RDOHTTPAccount
+                Dim exchangeAccount As Redemption.RDOExchangeAccount
+                Dim mapiAccount As Redemption.RDOMAPIAccount
                 Try
                     Select Case acct.AccountType
                         Case Redemption.rdoAccountType.atPOP3
-                            asa = acct
-                            gSender_SMTPAddress = asa.SMTPAddress
+                            pop3Account = acct
+                            gSender_SMTPAddress = pop3Account.SMTPAddress
                         Case Redemption.rdoAccountType.atIMAP
-                            asa3 = acct
-                            gSender_SMTPAddress = asa3.SMTPAddress
+                            imapAccount = acct
+                            gSender_SMTPAddress = imapAccount.SMTPAddress
                         Case Redemption.rdoAccountType.atHTTP
-                            asa4 = acct
-                            gSender_SMTPAddress = asa4.SMTPAddress
+                            httpAccount = acct
+                            gSender_SMTPAddress = httpAccount.SMTPAddress
                         Case Redemption.rdoAccountType.atExchange
-                            asa2 = rdo.Account
-                            gSender_SMTPAddress = asa2.User.SMTPAddress
+                            exchangeAccount = rdo.Account
+                            gSender_SMTPAddress = exchangeAccount.User.SMTPAddress
                         Case Redemption.rdoAccountType.atOther
-                            asa5 = acct
-                            gSender_SMTPAddress = asa5.CurrentUser.SMTPAddress
+                            mapiAccount = acct
+                            gSender_SMTPAddress = mapiAccount.CurrentUser.SMTPAddress
                     End Select
                 Catch ex As Exception
-                    dbg(ex.Message & "~ GSAR" & obj.ToString)
+                    dbg(ex.Message & "~ GSAR" & iStep.ToString)
                     gSender_SMTPAddress = ""
                 End Try
             End If
@@ -145,7 +145,7 @@ Module modUtilities
         Catch ex As Exception
             ' Any failure returns "" and discards recipients already collected, so callers cannot
             ' tell an error from an empty list. Finally still runs after this Return.
-            dbg(ex.Message & " (Recipients: " & adl & ")~ GSAR" & obj.ToString)
+            dbg(ex.Message & " (Recipients: " & adl & ")~ GSAR" & iStep.ToString)
             Return ""
         Finally
             Recipients = Nothing

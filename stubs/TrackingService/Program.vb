@@ -1,6 +1,6 @@
 ' Stand-in for the tracking web service that the add-in registers a message's links with. It listens on 127.0.0.1
 ' and answers only what Send_WebRequest asks, POST /api/send with the form field data (URL-encoded JSON of
-' WebRequest_1), with the JSON of WebResponse_ID, computed from the request:
+' WebRequest_ID), with the JSON of WebResponse_ID, computed from the request:
 '   TrackingService PORT SENDERS [CRM]      SENDERS, CRM: addresses separated by commas
 ' A sender it was started with gets status 100, a tracked address for each link (an id it assigns and keeps) and
 ' a pixel address, and the CRM addresses when the request asks for CRM; any other sender a status saying why not.

@@ -5,7 +5,7 @@ Imports System.Runtime.Serialization
 ''' JSONHelper.Serialize makes of it.
 ''' </summary>
 <DataContract()>
-Public Class WebRequest_1
+Public Class WebRequest_ID
 
     <DataMember()> Public userEmail As String
     <DataMember()> Public recipients As String
