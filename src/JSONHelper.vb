@@ -2,7 +2,6 @@ Imports System.Runtime.Serialization.Json
 Imports System.Text
 Imports System.IO
 Imports System.Web
-Imports Microsoft.Win32
 
 Public Class JSONHelper 
 

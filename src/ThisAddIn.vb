@@ -217,7 +217,6 @@ Partial Public NotInheritable Class ThisAddIn
             ' NewInspector consumes it.
             bolWrap = False
 
-            Dim msi As Outlook.MailItem = DirectCast(Item, Outlook.MailItem)
             Dim oExplorer As Outlook.Explorer = Globals.ThisAddIn.Application.ActiveExplorer()
             If Not oExplorer Is Nothing AndAlso Not oExplorer.ActiveInlineResponse Is Nothing Then
                 ' Inline Response
@@ -237,7 +236,6 @@ Partial Public NotInheritable Class ThisAddIn
 
             bolWrap = True
             oExplorer = Nothing
-            msi = Nothing
         Catch wtf As Exception
             handleError(wtf, "ThisAddIn", "ItemSend", "")
         End Try
@@ -438,7 +436,6 @@ Partial Public NotInheritable Class ThisAddIn
             End If
             Dim strTempHolder As String
             Dim strAlreadyDone As String = ""
-            Dim myTestString As String = ""
             strTempHolder = Regex.Replace(strBody, "<\/a>/", "</a>\r\n", RegexOptions.IgnoreCase)
 
             ' gUserScheme, gUserHostName and gUserPattern are spliced in as regex source, so each
@@ -669,8 +666,7 @@ Partial Public NotInheritable Class ThisAddIn
             End If
 
             dbg("Evaluate Response")
-            Dim resID As New WebResponse_ID
-            resID = JSONHelper.Deserialize(Of WebResponse_ID)(strDocument)
+            Dim resID As WebResponse_ID = JSONHelper.Deserialize(Of WebResponse_ID)(strDocument)
 
             If resID Is Nothing Then
 

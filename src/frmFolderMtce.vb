@@ -36,7 +36,7 @@ Public Class frmFolderMtce
     End Sub
 
     Private Sub txtName_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtName.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Suppressing Enter stops the TextBox beep before saving.
             e.SuppressKeyPress = True
             Save_Record()
@@ -49,7 +49,7 @@ Public Class frmFolderMtce
         txtName.Text = Trim(txtName.Text)
 
         If txtName.Text = "" Then
-            MsgBox("Name must be entered", 0, "Ralsarex")
+            MsgBox("Name must be entered", MsgBoxStyle.OkOnly, "Ralsarex")
             txtName.Focus()
             Return
         End If
@@ -62,13 +62,13 @@ Public Class frmFolderMtce
 
         'Make sure the description being entered doesn't include an invalid character.
         If txtName.Text.IndexOfAny(New Char() {"@"c, "."c, ","c, "!"c, "'"c, Chr(34)}) >= 0 Then
-            MsgBox("Invalid characters used in name." & vbCrLf & "The invalid characters are: @,.!'""", 0, "Ralsarex")
+            MsgBox("Invalid characters used in name." & vbCrLf & "The invalid characters are: @,.!'""", MsgBoxStyle.OkOnly, "Ralsarex")
             txtName.Focus()
             Return
         End If
 
         If txtName.Text = "Ignore Links" Or txtName.Text = "Company" Or txtName.Text = "Insert Links" Or txtName.Text = "Inactive Links" Then
-            MsgBox("Name is reserved.", 0, "Ralsarex")
+            MsgBox("Name is reserved.", MsgBoxStyle.OkOnly, "Ralsarex")
             txtName.Focus()
             Return
         End If
@@ -89,7 +89,7 @@ Public Class frmFolderMtce
             ' case, so a case-only rename is not a duplicate.
             If m_CurrentMode = "EDIT" And (UCase(txtName.Text) = UCase(m_Node.Text)) Then
             Else
-                MsgBox("Folder already exists.", 0, "Ralsarex")
+                MsgBox("Folder already exists.", MsgBoxStyle.OkOnly, "Ralsarex")
                 txtName.Focus()
                 lv_dataview = Nothing
                 lv_datatable = Nothing
@@ -102,8 +102,7 @@ Public Class frmFolderMtce
 
         Select Case m_CurrentMode
             Case "NEW"
-                Dim tnodeNew As New TreeNode
-                tnodeNew = m_parentnode.Nodes.Add(txtName.Text)
+                Dim tnodeNew As TreeNode = m_parentnode.Nodes.Add(txtName.Text)
                 tnodeNew.ImageIndex = 2
                 tnodeNew.SelectedImageIndex = 2
 

@@ -13,7 +13,6 @@ Module modRegistry
     Public Sub uSetRegValues()
         'configure the tracking options
 
-        Dim lCryptor As Boolean = True
         Dim rkSendPicSubKey As RegistryKey
 
         Try
@@ -35,8 +34,7 @@ Module modRegistry
                         rkSendPicSubKey.Close()
                         MsgBox("Change will not take effect until Outlook is restarted", MsgBoxStyle.OkOnly, "Ralsarex")
 
-                    ' lCryptor is True, so these two cases cover both values of gInsertImage.
-                    Case Is = lCryptor
+                    Case Is = True
                         rkSendPicSubKey.SetValue("Send Pictures With Document", 0)
                         rkSendPicSubKey.Close()
                         MsgBox("Change will not take effect until Outlook is restarted", MsgBoxStyle.OkOnly, "Ralsarex")

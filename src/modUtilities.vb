@@ -70,7 +70,6 @@ Module modUtilities
         Dim ns As Microsoft.Office.Interop.Outlook.NameSpace
         Dim acct As Redemption.RDOAccount
         Dim adr As Redemption.RDOAddressEntry
-        Dim acl As Redemption.RDOAccountOrderList
         Dim rdo As Redemption.RDOMail
         Dim session As Redemption.RDOSession
         Dim rec As Microsoft.Office.Interop.Outlook.Recipient
@@ -154,7 +153,6 @@ Module modUtilities
             adr = Nothing
             rdo = Nothing
             acct = Nothing
-            acl = Nothing
             session = Nothing
         End Try
         Return adl
@@ -349,9 +347,7 @@ Module modUtilities
         End Try
     End Function
     Public Function GenerateGUID() As String
-        Dim myguid As String
-        myguid = UCase(Guid.NewGuid.ToString)
-        Return myguid
+        Return UCase(Guid.NewGuid.ToString)
     End Function
     Public Function GetOutlookVersion(ByVal sversion As String) As Integer
         Dim rval As String
@@ -642,9 +638,7 @@ Module modUtilities
         End If
     End Function
     Public Function uEncodeXML(ByVal val As String) As String
-        Dim rval As String = SecurityElement.Escape(val)
-
-        Return rval
+        Return SecurityElement.Escape(val)
     End Function
 
     Public Sub Open_Link_Manager()

@@ -163,7 +163,4 @@ Namespace Redemption
     End Class
 
     ''' <summary>Declared by the add-in, never filled: the type alone is needed.</summary>
-    Public Class RDOAccountOrderList
-    End Class
-
 End Namespace
