@@ -23,7 +23,7 @@ Public Class frmFolderMtce
         Me.Close()
     End Sub
 
-    Private Sub frmGroup_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFolderMtce_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Select Case m_CurrentMode
             Case "NEW"

@@ -224,7 +224,7 @@ SkipDupCheck:
         dv = Nothing
     End Sub
 
-    Private Sub frmEdit_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLinkMtce_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         labFolder.Text = m_CurrentFolder
 
@@ -266,11 +266,11 @@ SkipDupCheck:
 
     End Sub
 
-    Private Sub txtLink_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLink.Enter
+    Private Sub cboLink_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLink.Enter
         ' Select the entire field when enter
         sender.SelectAll()
     End Sub
-    Private Sub txtName_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLinkText.Enter
+    Private Sub txtLinkText_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLinkText.Enter
         ' Select the entire field when enter
         sender.SelectAll()
     End Sub
